@@ -69,7 +69,7 @@ Partial Class Dietary_DietAssessmentSummary
                     ' the last one sets the date and doctor.
                     If Request("IpNo") = dt_Visits.Rows(i).Item("IP_NO") Then
                         spnDate.InnerText = ovisits.GetDateString(dt_Visits.Rows(i).Item("AdmitDate"), "dd/MM/yyyy")
-                        oSettings = oSettingBLL.GetDoctorSettings(Request("DoctorName"))
+                        oSettings = oSettingBLL.GetDoctorSettings(Request("DoCode"))
 
                         If oSettings.DefaultDocLabel.Length > 0 Then
                             spnDocCaption.InnerText = oSettings.DefaultDocLabel
