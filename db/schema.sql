@@ -26,3 +26,15 @@ CREATE TABLE diet_admission (
     docode text REFERENCES doctor,
     mhc_id integer REFERENCES hospital
 );
+
+-- One row an assessed item, for an outpatient visit (opip OP, visit_ip_no the visit serial number)
+-- or a diet admission (opip IP, visit_ip_no the IP number).
+CREATE TABLE diet_assessment (
+    id serial PRIMARY KEY,
+    pt_no text NOT NULL,
+    opip text NOT NULL,
+    visit_ip_no text NOT NULL,
+    assessed_on timestamp NOT NULL,
+    item text NOT NULL,
+    item_value text
+);
