@@ -108,8 +108,8 @@ Partial Class Dietary_DietAssessmentSummary
                             SpnHospitalHead.Visible = False
                         End If
                     Else
-                        SpnHospitalHead.Visible = True
-                        SpnHospital.Visible = True
+                        SpnHospitalHead.Visible = False
+                        SpnHospital.Visible = False
                     End If
                 End If
             End If
