@@ -42,7 +42,7 @@ Partial Class Dietary_DietAssessmentSummary
 
     Private Sub LoadPreviousVisits()
         Dim oOPVisitBLL As New OpConsultBLL, dt_Visits As New DataTable
-        Dim ovisits As New ClassDbFunctions, sHtml As String = ""
+        Dim oDbFunctions As New ClassDbFunctions, sHtml As String = ""
         Dim oHospitalBLL As New HospitalBLL, dt_Hospital As New DataTable
         Dim oSettings As New DoctorSettingsDto, oSettingBLL As New SettingsBLL
         Dim oCommon As GenFunction, i As Integer
@@ -68,7 +68,7 @@ Partial Class Dietary_DietAssessmentSummary
                     ' value. Matching does not stop at the first hit, so if several rows match,
                     ' the last one sets the date and doctor.
                     If Request("IpNo") = dt_Visits.Rows(i).Item("IP_NO") Then
-                        spnDate.InnerText = ovisits.GetDateString(dt_Visits.Rows(i).Item("AdmitDate"), "dd/MM/yyyy")
+                        spnDate.InnerText = oDbFunctions.GetDateString(dt_Visits.Rows(i).Item("AdmitDate"), "dd/MM/yyyy")
                         oSettings = oSettingBLL.GetDoctorSettings(Request("DoCode"))
 
                         If oSettings.DefaultDocLabel.Length > 0 Then
@@ -132,7 +132,7 @@ Partial Class Dietary_DietAssessmentSummary
                     End If
 
                     sHtml = sHtml & "<td style='display:none;'>" & HttpUtility.HtmlEncode(Convert.ToString(IIf(Not IsDBNull(dt_Visits.Rows(i).Item("IP_NO")), dt_Visits.Rows(i).Item("IP_NO"), ""))) & "</td>"
-                    sHtml = sHtml & "<td>" & IIf(Not IsDBNull(dt_Visits.Rows(i).Item("AdmitDate")), ovisits.GetDateString(dt_Visits.Rows(i).Item("AdmitDate"), "dd/MM/yyyy"), "") & "</td>"
+                    sHtml = sHtml & "<td>" & IIf(Not IsDBNull(dt_Visits.Rows(i).Item("AdmitDate")), oDbFunctions.GetDateString(dt_Visits.Rows(i).Item("AdmitDate"), "dd/MM/yyyy"), "") & "</td>"
                     sHtml = sHtml & "<td>" & HttpUtility.HtmlEncode(Convert.ToString(IIf(Not IsDBNull(dt_Visits.Rows(i).Item("DocName")), dt_Visits.Rows(i).Item("DocName"), ""))) & "</td>"
 
                     sHtml += "</tr>"
@@ -142,11 +142,11 @@ Partial Class Dietary_DietAssessmentSummary
                 ' dated D0 and D1, From is D1 and To is D0. A single row gives the same date for
                 ' both ends.
                 If dt_Visits.Rows.Count > 0 Then
-                    hidDietTDate.Value = ovisits.GetDateString(dt_Visits.Rows(0).Item("AdmitDate"), "dd/MM/yyyy")
+                    hidDietTDate.Value = oDbFunctions.GetDateString(dt_Visits.Rows(0).Item("AdmitDate"), "dd/MM/yyyy")
                     If dt_Visits.Rows.Count > 1 Then
-                        hidDietFDate.Value = ovisits.GetDateString(dt_Visits.Rows(1).Item("AdmitDate"), "dd/MM/yyyy")
+                        hidDietFDate.Value = oDbFunctions.GetDateString(dt_Visits.Rows(1).Item("AdmitDate"), "dd/MM/yyyy")
                     Else
-                        hidDietFDate.Value = ovisits.GetDateString(dt_Visits.Rows(0).Item("AdmitDate"), "dd/MM/yyyy")
+                        hidDietFDate.Value = oDbFunctions.GetDateString(dt_Visits.Rows(0).Item("AdmitDate"), "dd/MM/yyyy")
                     End If
                 End If
             Else
@@ -158,18 +158,18 @@ Partial Class Dietary_DietAssessmentSummary
                     End If
 
                     sHtml = sHtml & "<td style='display:none;'>" & HttpUtility.HtmlEncode(Convert.ToString(IIf(Not IsDBNull(dt_Visits.Rows(i).Item("VISITSLNO")), dt_Visits.Rows(i).Item("VISITSLNO"), ""))) & "</td>"
-                    sHtml = sHtml & "<td>" & IIf(Not IsDBNull(dt_Visits.Rows(i).Item("VISITDATE")), ovisits.GetDateString(dt_Visits.Rows(i).Item("VISITDATE"), "dd/MM/yyyy"), "") & "</td>"
+                    sHtml = sHtml & "<td>" & IIf(Not IsDBNull(dt_Visits.Rows(i).Item("VISITDATE")), oDbFunctions.GetDateString(dt_Visits.Rows(i).Item("VISITDATE"), "dd/MM/yyyy"), "") & "</td>"
                     sHtml = sHtml & "<td>" & HttpUtility.HtmlEncode(Convert.ToString(IIf(Not IsDBNull(dt_Visits.Rows(i).Item("DOCTOR")), dt_Visits.Rows(i).Item("DOCTOR"), ""))) & "</td>"
 
                     sHtml += "</tr>"
                 Next
 
                 If dt_Visits.Rows.Count > 0 Then
-                    hidDietTDate.Value = ovisits.GetDateString(dt_Visits.Rows(0).Item("VISITDATE"), "dd/MM/yyyy")
+                    hidDietTDate.Value = oDbFunctions.GetDateString(dt_Visits.Rows(0).Item("VISITDATE"), "dd/MM/yyyy")
                     If dt_Visits.Rows.Count > 1 Then
-                        hidDietFDate.Value = ovisits.GetDateString(dt_Visits.Rows(1).Item("VISITDATE"), "dd/MM/yyyy")
+                        hidDietFDate.Value = oDbFunctions.GetDateString(dt_Visits.Rows(1).Item("VISITDATE"), "dd/MM/yyyy")
                     Else
-                        hidDietFDate.Value = ovisits.GetDateString(dt_Visits.Rows(0).Item("VISITDATE"), "dd/MM/yyyy")
+                        hidDietFDate.Value = oDbFunctions.GetDateString(dt_Visits.Rows(0).Item("VISITDATE"), "dd/MM/yyyy")
                     End If
                 End If
             End If
